@@ -492,7 +492,7 @@ Public Class LogParser
                 Return LogTypeXMLInput
             Case LogInputTypes.REGEX
                 'T. REGEX
-                Dim LogTypeRegex As New MSUtil.LogParser.InputFormats.Regex
+                Dim LogTypeRegex As New MSUtil.LogParser.InputFormats.Log4Net
 
                 Return LogTypeRegex
             Case LogInputTypes.LOG4NET

@@ -3,6 +3,7 @@ Option Explicit On
 Imports System.Text.RegularExpressions
 Imports System.Reflection
 
+Namespace Utility
 Public Class UtilityMethods
 
     ''' <summary>
@@ -99,3 +100,4 @@ Public Class UtilityMethods
     End Function
 
 End Class
+End Namespace

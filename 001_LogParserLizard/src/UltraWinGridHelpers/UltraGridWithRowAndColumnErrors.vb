@@ -22,7 +22,7 @@ Public Class UltraGridWithRowAndColumnErrors
         ' Skipped in the designer, so the icon file and tooltip are needed only at run time.
         If Not (Me.DesignMode) Then
             ' imageError.ICO must sit next to the executable, or Image.FromFile throws.
-            errorImage = Image.FromFile(Application.StartupPath + "\imageError.ICO")
+            errorImage = Image.FromFile(IO.Path.Combine(Application.StartupPath, "imageError.ICO"))
             tipError = New ToolTip()
             tipError.Active = True
             tipError.RemoveAll()

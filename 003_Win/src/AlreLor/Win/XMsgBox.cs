@@ -65,5 +65,44 @@ namespace AlreLor.Win
         /// Static, so one language is shared by every box in the process. It defaults to MK.
         /// </summary>
         public static XMsgBoxLanguages CurrentLanguage = XMsgBoxLanguages.MK;
+
+        public static void Info(IWin32Window owner, string text)
+        {
+            Show(owner, text, Caption("Information", "Информација"), MessageBoxButtons.OK, MessageBoxIcon.Information);
+        }
+
+        public static void Warning(IWin32Window owner, string text)
+        {
+            Show(owner, text, Caption("Warning", "Предупредување"), MessageBoxButtons.OK, MessageBoxIcon.Warning);
+        }
+
+        public static void Error(IWin32Window owner, string text)
+        {
+            Show(owner, text, Caption("Error", "Грешка"), MessageBoxButtons.OK, MessageBoxIcon.Error);
+        }
+
+        /// <summary>
+        /// Asks Yes or No. The answer comes back as XMsgBoxResults.Yes or XMsgBoxResults.No.
+        /// </summary>
+        public static XMsgBoxResults Confirm(IWin32Window owner, string text)
+        {
+            return Show(owner, text, Caption("Confirm", "Потврда"), MessageBoxButtons.YesNo, MessageBoxIcon.Question);
+        }
+
+        /// <summary>
+        /// A null owner is allowed: the box then belongs to the active window.
+        /// </summary>
+        private static XMsgBoxResults Show(IWin32Window owner, string text, string caption, MessageBoxButtons buttons, MessageBoxIcon icon)
+        {
+            return ConvertResult((int)MessageBox.Show(owner, text, caption, buttons, icon));
+        }
+
+        private static string Caption(string english, string macedonian)
+        {
+            if (CurrentLanguage == XMsgBoxLanguages.EN)
+                return english;
+            else
+                return macedonian;
+        }
     }
 }

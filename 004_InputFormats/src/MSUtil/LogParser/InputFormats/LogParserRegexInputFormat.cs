@@ -343,14 +343,18 @@ namespace MSUtil.LogParser.InputFormats
 		{
 			try
 			{
-				if (_currLine == null)
+				do
 				{
-					_currLine = _reader.GetNextLine();
-				}
+					if (_currLine == null)
+					{
+						_currLine = _reader.GetNextLine();
+					}
 
-				// No line means every input has been read, so the record stream ends.
-				if (_currLine == null) { return false; }
-				return ParseLine();
+					// No line means every input has been read, so the record stream ends.
+					if (_currLine == null) { return false; }
+				}
+				while (!ParseLine()); // A line that does not match gives no record.
+				return true;
 			}
 			catch (Exception e)
 			{
@@ -458,8 +462,8 @@ namespace MSUtil.LogParser.InputFormats
 			}
 			else
 			{
-				// Clearing the line makes the next ReadRecord fetch a fresh line instead of
-				// matching this one again.
+				// Clearing the line makes ReadRecord fetch a fresh line instead of matching this
+				// one again.
 				_currLine = null; // Mark the start of possibly another invalid line
 
 				if (_showWarnings)
@@ -478,7 +482,7 @@ namespace MSUtil.LogParser.InputFormats
 				}
 			}
 
-			return true;
+			return m.Success;
 		}
 
 		[return: MarshalAs(UnmanagedType.Struct)]

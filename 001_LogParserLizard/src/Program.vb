@@ -1,0 +1,5 @@
+Module Program
+    Sub Main()
+        Application.Run(MyAppForms.MainForm)
+    End Sub
+End Module
