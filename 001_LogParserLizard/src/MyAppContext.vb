@@ -47,6 +47,8 @@ Public NotInheritable Class MyAppContext
         oMail = New Net.Mail.MailMessage("logger@mail.example", "support@devteam.example")
         oMail.Subject = "Log Parser Lizard v1.0 " & "Logs " & DateTime.Now.ToString("dddd, dd.MM.yyyy hh:mm:ss")
         oMail.IsBodyHtml = False
+        ' Mono's SmtpClient fails on a message that has attachments and no body.
+        oMail.Body = ""
 
         ' Attaches a copy rather than the live log. Overwrite is on, so a copy left by an earlier
         ' failed send is replaced.

@@ -150,7 +150,6 @@ Partial Class frmLogReportCommand
         '
         'frmLogReportCommand
         '
-        Me.ClientSize = New System.Drawing.Size(640, 480)
         Me.Controls.Add(Me.grdResults)
         Me.Controls.Add(Me.Splitter1)
         Me.Controls.Add(Me.pnlQuery)
