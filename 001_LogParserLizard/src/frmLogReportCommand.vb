@@ -20,7 +20,15 @@ Public Class frmLogReportCommand
         End Try
     End Sub
 
-    Private Sub frmLogReportCommand_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated, MyBase.GotFocus
+    Private Sub frmLogReportCommand_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
+        ShowQuery()
+    End Sub
+
+    ''' <summary>
+    ''' frmMain focuses a window that it loads again; it then comes forward.
+    ''' </summary>
+    Private Sub frmLogReportCommand_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.GotFocus
+        Me.Activate()
         ShowQuery()
     End Sub
 

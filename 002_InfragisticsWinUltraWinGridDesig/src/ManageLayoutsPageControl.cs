@@ -514,8 +514,10 @@ namespace Infragistics.Win.UltraWinGrid.Design
 									return;
 								}
 
-								// Write from the start of the existing file.
+								// Write from the start of the existing file, truncated so a shorter layout
+								// leaves none of the old file's bytes at the end.
 								destStream.Position = 0;
+								destStream.SetLength(0);
 								// if this is a reset, simply save the src layout to outputstream
 								if (destLayoutPicker.ResetDestinationLayout)
 								{

@@ -235,7 +235,9 @@ namespace Infragistics.Win.UltraWinToolbars
                 else
                 {
                     item = onToolbar ? (ToolStripItem)new ToolStripButton() : new ToolStripMenuItem();
-                    item.Click += (s, e) => ToolClick?.Invoke(this, new ToolClickEventArgs(tool));
+                    // Raised once the strip is done with the click: a handler that pumps messages
+                    // for long (a query run) would otherwise leave the mouse with the strip.
+                    item.Click += (s, e) => DockWithinContainer.BeginInvoke(new Action(() => ToolClick?.Invoke(this, new ToolClickEventArgs(tool))));
                 }
                 root.SharedProps.Bind(item);
                 bound.Add(root.SharedProps);
