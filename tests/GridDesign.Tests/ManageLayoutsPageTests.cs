@@ -1,3 +1,5 @@
+using System;
+using System.Collections.Generic;
 using System.IO;
 using System.Reflection;
 using System.Windows.Forms;
@@ -10,8 +12,29 @@ using Xunit;
 
 namespace GridDesign.Tests
 {
-	public class ManageLayoutsPageTests
+	public class ManageLayoutsPageTests : IDisposable
 	{
+		// The page brings back the settings saved on this machine. Each test starts without them,
+		// and they are put back after it.
+		const string SettingsKey = UltraGridDesignerDialog.DESIGNER_REG_KEY + "\\ManageLayoutsPage";
+		readonly Dictionary<string, object> saved = new Dictionary<string, object>();
+
+		public ManageLayoutsPageTests()
+		{
+			using (RegistryKey settings = Registry.CurrentUser.CreateSubKey(SettingsKey))
+				foreach (string name in settings.GetValueNames())
+					saved[name] = settings.GetValue(name);
+			Registry.CurrentUser.DeleteSubKeyTree(SettingsKey, false);
+		}
+
+		public void Dispose()
+		{
+			Registry.CurrentUser.DeleteSubKeyTree(SettingsKey, false);
+			using (RegistryKey settings = Registry.CurrentUser.CreateSubKey(SettingsKey))
+				foreach (var value in saved)
+					settings.SetValue(value.Key, value.Value);
+		}
+
 		// General: the layout's override; Bands: the band's override.
 		static void Design(UltraGridLayout layout)
 		{
@@ -102,24 +125,16 @@ namespace GridDesign.Tests
 		[Fact]
 		public void BringsBackTheSplitterAndTabAtTheNextStart()
 		{
-			const string key = UltraGridDesignerDialog.DESIGNER_REG_KEY + "\\ManageLayoutsPage";
-			try
+			using (var p = new PageOnForm())
 			{
-				using (var p = new PageOnForm())
-				{
-					PageOnForm.Field<Splitter>(p.Page, "splitterMain").SplitPosition = 120;
-					p.Tabs.Tabs["CopyLayout"].Selected = true;
-					p.Page.SaveSettingsToRegistry();
-				}
-				using (var p = new PageOnForm())
-				{
-					Assert.Equal(120, PageOnForm.Field<Splitter>(p.Page, "splitterMain").SplitPosition);
-					Assert.Equal("CopyLayout", p.Tabs.SelectedTab.Key);
-				}
+				PageOnForm.Field<Splitter>(p.Page, "splitterMain").SplitPosition = 120;
+				p.Tabs.Tabs["CopyLayout"].Selected = true;
+				p.Page.SaveSettingsToRegistry();
 			}
-			finally
+			using (var p = new PageOnForm())
 			{
-				Registry.CurrentUser.DeleteSubKeyTree(key, false);
+				Assert.Equal(120, PageOnForm.Field<Splitter>(p.Page, "splitterMain").SplitPosition);
+				Assert.Equal("CopyLayout", p.Tabs.SelectedTab.Key);
 			}
 		}
 
