@@ -28,7 +28,7 @@ Public Class FileNode
     Public Sub New(ByVal filename As String)
         Me.m_Filename = filename
         'Display name is same as file name
-        Me.Text = FileName
+        Me.Text = Me.FileName
     End Sub
 End Class
 

@@ -113,10 +113,11 @@ Public Class LogParser
         End Get
         Set(ByVal value As Boolean)
             ' Setting False resumes reading at once, inside this setter, and returns only when the
-            ' query ends or pauses again. Setting True stops the loop at its next check.
+            ' query ends or pauses again; with no run in progress there is nothing to resume.
+            ' Setting True stops the loop at its next check.
             m_Paused = value
             RaiseEvent Paused(m_Paused)
-            If m_Paused = False Then
+            If m_Paused = False AndAlso m_InProgress Then
                 GetParsedTable()
             End If
         End Set
@@ -279,6 +280,7 @@ Public Class LogParser
         ' Fill DataTable with query results.
         objAdapter.Fill(m_DataTable)
 
+        m_InProgress = False
         RaiseEvent Finshed()
 
     End Sub
@@ -297,6 +299,8 @@ Public Class LogParser
             If m_LogQuery Is Nothing Then
                 m_LogQuery = New LogQueryClassClass()
             End If
+            ' A run left paused still holds its record set open.
+            If m_RecordSet IsNot Nothing Then m_RecordSet.close()
             m_RecordSet = m_LogQuery.Execute(query, logType)
             GetParsedTable()
         End If
@@ -331,6 +335,8 @@ Public Class LogParser
             If m_LogQuery Is Nothing Then
                 m_LogQuery = New LogQueryClassClass()
             End If
+            ' A run left paused still holds its record set open.
+            If m_RecordSet IsNot Nothing Then m_RecordSet.close()
             m_RecordSet = m_LogQuery.Execute(query, logType)
             GetParsedTable()
         End If

@@ -60,6 +60,8 @@ Public NotInheritable Class MyAppContext
         ' Host and credentials come from the mailSettings section of the application config.
         Dim SmtpMail As New Net.Mail.SmtpClient()
         SmtpMail.Send(oMail)
+        ' The attachment holds the copy open until the message is disposed.
+        oMail.Dispose()
 
         System.IO.File.Delete(logFileLocationTemp)
 

@@ -27,7 +27,7 @@ Public Class UtilityMethods
                         xprop.InnerText = "(null)"
                     Else
                         ' Values are kept as ToString text; any type not listed in SetObject is
-                        ' restored as a String.
+                        ' restored by its type converter.
                         xprop.InnerText = val.ToString
                     End If
                     xobj.AppendChild(xprop)
@@ -45,7 +45,7 @@ Public Class UtilityMethods
     End Function
 
     ''' <summary>
-    ''' Sets the object properties to the xml created by the DumpObject function Note: This is a quick dump that only sets public properties without parameters
+    ''' Sets the object properties to the xml created by the DumpObject function Note: This is a quick dump that only sets public writable properties without parameters
     ''' </summary>
     Public Shared Sub SetObject(ByRef obj As Object, ByVal obdump As String)
         Dim xdoc As New System.Xml.XmlDocument
@@ -56,7 +56,8 @@ Public Class UtilityMethods
             Throw New ArgumentException("Object type mismatch in function SetObject")
         End If
         For Each pi As PropertyInfo In obj.GetType.GetProperties
-            If pi.GetGetMethod.GetParameters.Length = 0 Then
+            ' The dump also holds read-only properties, which are left as they are.
+            If pi.CanWrite AndAlso pi.GetGetMethod.GetParameters.Length = 0 Then
                 ' Properties absent from the dump keep their current value.
                 Dim xprop As System.Xml.XmlElement = xobj.SelectSingleNode(pi.Name)
                 If xprop IsNot Nothing Then
@@ -82,7 +83,11 @@ Public Class UtilityMethods
                         Dim val As Boolean = CBool(xprop.InnerText)
                         pi.SetValue(obj, val, Nothing)
                     Else
-                        Dim val As String = xprop.InnerText
+                        ' Other types, such as Long, Single or an enum, are read back by their type
+                        ' converter; a type that has none from text takes the text itself.
+                        Dim val As Object = xprop.InnerText
+                        Dim converter As System.ComponentModel.TypeConverter = System.ComponentModel.TypeDescriptor.GetConverter(pi.PropertyType)
+                        If converter.CanConvertFrom(GetType(String)) Then val = converter.ConvertFromString(xprop.InnerText)
                         pi.SetValue(obj, val, Nothing)
                     End If
                 End If
@@ -96,7 +101,8 @@ Public Class UtilityMethods
         options = _
          CType(IIf(isCaseSensitive = True, RegexOptions.None, RegexOptions.IgnoreCase), RegexOptions)
         ' ** Replace oldValue with newVaue.
-        Return Regex.Replace(sourceString, Regex.Escape(oldValue), newValue, options)
+        ' ** "$" is doubled so that newValue is inserted as written, not read as substitutions.
+        Return Regex.Replace(sourceString, Regex.Escape(oldValue), newValue.Replace("$", "$$"), options)
     End Function
 
 End Class

@@ -129,6 +129,7 @@ Partial Public Class frmExport
             If dlg.ShowDialog = DialogResult.OK Then
                 m_QueryProperties = dlg.QueryProperties
             End If
+            dlg.Dispose()
 
         Catch ex As Exception
             MyAppContext.HandleException(ex)
@@ -149,6 +150,7 @@ Partial Public Class frmExport
             If dlg.ShowDialog = DialogResult.OK Then
                 m_QueryOutputProperties = dlg.QueryProperties
             End If
+            dlg.Dispose()
 
         Catch ex As Exception
             MyAppContext.HandleException(ex)
@@ -192,6 +194,7 @@ Partial Public Class frmExport
             If dlg.ShowDialog = DialogResult.OK Then
                 m_QueryProperties = dlg.QueryProperties
             End If
+            dlg.Dispose()
 
         Catch ex As Exception
             MyAppContext.HandleException(ex)

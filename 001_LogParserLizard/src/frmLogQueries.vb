@@ -181,6 +181,10 @@ Public Class frmLogQueries
                                 Dim f_OldQ As dsQueries.QueriesRow = m_dsQueries.Queries.Select("QueryId=" & f_Node.Key.Substring(c_QueryNodeTag.Length))(0)
                                 f_OldQ.Delete()
                                 m_dsQueries.AcceptChanges()
+                                ' The deleted query was the open one, so OK and Properties no
+                                ' longer reach its row.
+                                m_CurrentQuery = Nothing
+                                btnProperties.Enabled = False
                                 ' The tree is rebuilt from the tables rather than by removing a
                                 ' single node, so it always matches the data set.
                                 LoadQueries()
@@ -281,6 +285,7 @@ Public Class frmLogQueries
                 'Save existing properties
                 m_CurrentQuery.Options = CType(f_frmLogProperties.QueryProperties, String)
             End If
+            f_frmLogProperties.Dispose()
 
         Catch ex As Exception
             MyAppContext.HandleException(ex)

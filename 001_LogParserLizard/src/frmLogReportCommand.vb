@@ -63,16 +63,19 @@ Public Class frmLogReportCommand
                     If frm.ShowDialog() = DialogResult.OK Then
                         QueryProperties = frm.QueryProperties
                     End If
+                    frm.Dispose()
                 Case "Export"
                     Dim frm As New frmExport
                     frm.Query = Query
                     frm.QueryType = InputLogFormatType
                     frm.QueryProperties = QueryProperties
                     frm.ShowDialog()
+                    frm.Dispose()
                 Case "Columns"
                     Dim frm As New frmListOfColumns
                     frm.DataTable = LogParser.DataTable
                     frm.ShowDialog()
+                    frm.Dispose()
                 Case "ExportToExcel"
                     HelperFunctions.ExportToExcel(grdResults)
                 Case "PrintPreview"

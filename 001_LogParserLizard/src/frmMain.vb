@@ -14,6 +14,8 @@ Public Class frmMain
     End Sub
 
     Dim m_dsQueries As dsQueries = Nothing
+    ' Set once Exit on the toolbar has been confirmed, so closing does not ask again.
+    Dim m_ExitConfirmed As Boolean = False
 
     Public ReadOnly Property Queries() As dsQueries
         Get
@@ -47,6 +49,7 @@ Public Class frmMain
                     Dim MsgCapt As String
                     MsgCapt = "Are you really sure that you want to exit this application?"
                     If (XMsgBox.Confirm(Me, MsgCapt) = XMsgBox.XMsgBoxResults.Yes) Then
+                        m_ExitConfirmed = True
                         Application.Exit()
                     End If
                 Case "SendLogs"
@@ -76,8 +79,8 @@ Public Class frmMain
     Private Sub frmMain_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         Dim MsgCapt As String
         MsgCapt = "Are you really sure that you want to exit this application?"
-        ' Closing goes ahead only on an explicit Yes.
-        If (XMsgBox.Confirm(Me, MsgCapt) <> XMsgBox.XMsgBoxResults.Yes) Then
+        ' Closing goes ahead only on an explicit Yes, here or to Exit on the toolbar.
+        If Not m_ExitConfirmed AndAlso (XMsgBox.Confirm(Me, MsgCapt) <> XMsgBox.XMsgBoxResults.Yes) Then
             e.Cancel = True
         End If
     End Sub

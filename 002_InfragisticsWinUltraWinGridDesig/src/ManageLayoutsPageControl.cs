@@ -521,7 +521,7 @@ namespace Infragistics.Win.UltraWinGrid.Design
 								// if this is a reset, simply save the src layout to outputstream
 								if (destLayoutPicker.ResetDestinationLayout)
 								{
-									tempLayout = sourceLayout;
+									tempLayout = sourceLayout.Clone();
 								}
 								else
 								{
@@ -539,7 +539,7 @@ namespace Infragistics.Win.UltraWinGrid.Design
 									// check. That error is reported rather than overwriting the
 									// file.
 									destStream = File.Open(destLayoutPicker.SelectedFilename, FileMode.CreateNew, FileAccess.Write, FileShare.None);
-									tempLayout = sourceLayout;
+									tempLayout = sourceLayout.Clone();
 								}
 								catch (Exception ex)
 								{

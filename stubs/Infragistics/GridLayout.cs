@@ -118,9 +118,8 @@ namespace Infragistics.Win.UltraWinGrid
             s.OnChanged();
         }
 
-        public void Dispose()
-        {
-        }
+        /// <summary>Lets go of the settings: a disposed layout keeps none of them.</summary>
+        public void Dispose() => s.Reset();
     }
 
     /// <summary>The grid's named layouts, found by key or by index.</summary>

@@ -91,6 +91,8 @@ namespace GridDesign.Tests
 					p.Pick(p.Dest, LayoutSource.LayoutFile, file);
 					Assert.Equal(new[] { "Confirm Copy Layout", "Copy Layout" }, p.Perform());
 					Assert.True(File.Exists(file));
+					// The grid keeps its own layout.
+					Assert.True(HasDesign(p.Grid.DisplayLayout, true, true));
 
 					p.Grid.DisplayLayout.Reset();
 					p.Pick(p.Dest, LayoutSource.DisplayLayout);

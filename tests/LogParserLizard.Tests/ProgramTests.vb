@@ -46,6 +46,18 @@ Public Class ProgramTests
         Dim saved As dsQueries.QueriesRow = MyAppForms.MainForm.Queries.Queries(0)
         Assert.Equal(LogParser.LogInputTypes.CSV, CType(saved.QueryType, LogParser.LogInputTypes))
         Assert.Equal("SELECT * FROM 'a.csv'", saved.Query)
+
+        ' Once the open query is deleted, Properties has no query to edit, and OK saves the rest.
+        frm = New frmLogQueries
+        frm.Show()
+        frm.treeQueries.Nodes(0).Nodes(0).Selected = True
+        Answering(Sub() ClickTool(frm, frm.UltraToolbarsManager1, "DeleteQuery"))
+        Assert.Empty(Answering(Sub() frm.btnProperties.PerformClick()))
+        Assert.Empty(Answering(Sub() frm.btnOK.PerformClick()))
+        Assert.Equal(DialogResult.OK, frm.DialogResult)
+        frm.Dispose()
+        MyAppForms.MainForm.LoadQueries()
+        Assert.Equal(0, MyAppForms.MainForm.Queries.Queries.Count)
     End Sub
 
     <Fact>
@@ -84,6 +96,20 @@ Public Class ProgramTests
         Dim parser As New LogParser(LogParser.LogInputTypes.LOG4NET)
         parser.Parse("SELECT Message FROM '" & Path.Combine(folder, "app.log") & "'", frm.QueryProperties)
         Assert.Equal("started", parser.DataTable.Rows(0)("Message"))
+    End Sub
+
+    Public Class Sample
+        Public Property Size As Long
+        Public Property Day As DayOfWeek
+        Public ReadOnly Property Name As String = "fixed"
+    End Class
+
+    <Fact>
+    Public Sub ADumpComesBackWithItsTypesAndLeavesReadOnlyPropertiesAlone()
+        Dim restored As Object = New Sample
+        Utility.UtilityMethods.SetObject(restored, Utility.UtilityMethods.DumpObject(New Sample With {.Size = 5000000000L, .Day = DayOfWeek.Friday}))
+        Assert.Equal(5000000000L, restored.Size)
+        Assert.Equal(DayOfWeek.Friday, restored.Day)
     End Sub
 
     <Fact>

@@ -47,6 +47,8 @@ Public Class QueryWindowTests
     Public Sub PauseNextRecordsAndCancelCountTheRows()
         m_Parser = New LogParser(LogParser.LogInputTypes.CSV)
         AddHandler m_Parser.RecordProcessed, AddressOf PauseAtTen
+        ' Continue before any run has nothing to resume.
+        m_Parser.Pause = False
         m_Parser.Parse("SELECT Id FROM '" & WriteCsv(100) & "'", "")
         Assert.Equal(10, m_Parser.DataTable.Rows.Count)
         Assert.True(m_Parser.InProgress)

@@ -21,9 +21,10 @@ Public Class UltraGridWithRowAndColumnErrors
         MyBase.OnInitializeLayout(e)
         ' Skipped in the designer, so the icon file and tooltip are needed only at run time.
         If Not (Me.DesignMode) Then
-            ' imageError.ICO must sit next to the executable, or Image.FromFile throws.
-            errorImage = Image.FromFile(IO.Path.Combine(Application.StartupPath, "imageError.ICO"))
-            tipError = New ToolTip()
+            ' imageError.ICO must sit next to the executable, or Image.FromFile throws. The image
+            ' and tooltip are made once and kept when the layout is initialized again.
+            If errorImage Is Nothing Then errorImage = Image.FromFile(IO.Path.Combine(Application.StartupPath, "imageError.ICO"))
+            If tipError Is Nothing Then tipError = New ToolTip()
             tipError.Active = True
             tipError.RemoveAll()
         End If

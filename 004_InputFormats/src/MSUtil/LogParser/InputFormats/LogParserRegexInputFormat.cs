@@ -371,7 +371,9 @@ namespace MSUtil.LogParser.InputFormats
 			Match m = _lineRegex.Match(_currLine);
 			if (m.Success)
 			{
-				// Set the line number field
+				// Set the file name and line number fields before the read-ahead below can move
+				// the reader on to the next file.
+				_fields[FILE_NAME].Value = _reader.CurrentFilename;
 				_fields[ROW_NUMBER].Value = _reader.CurrentLineNum;
 
 				// Parse each matched group into a (strongly typed) field (object).
@@ -436,7 +438,8 @@ namespace MSUtil.LogParser.InputFormats
 				// it stays in _currLine so ReadRecord parses it without fetching another line.
 				_currLine = _reader.GetNextLine(); // This line is part of the full message
 				bool seenException = false;
-				while (_currLine != null && !_lineRegex.IsMatch(_currLine)) // While we don't find a valid log start line
+				// A line of the next file is never part of this record.
+				while (_currLine != null && !_lineRegex.IsMatch(_currLine) && _reader.CurrentFilename == (string)_fields[FILE_NAME].Value) // While we don't find a valid log start line
 				{
 					// Once a continuation line contains "Exception", that line and every later
 					// continuation line of this record go into the exception text.
@@ -488,9 +491,7 @@ namespace MSUtil.LogParser.InputFormats
 		[return: MarshalAs(UnmanagedType.Struct)]
 		public System.Object GetValue(int index)
 		{
-			// Index 0 comes from the reader so each row reports the file it came from. The
-			// Filename field object only holds the slot.
-			if (index == 0) { return _reader.CurrentFilename; }
+			// The Filename field holds the file the record came from, set when its line matched.
 			return _fields[index].Value;
 		}
 
@@ -535,10 +536,13 @@ namespace MSUtil.LogParser.InputFormats
 			{
 				// Deserialize XML Schema
 				XmlSerializer s = new XmlSerializer(typeof(config));
-				FileStream schemaIn = new FileStream(configFile, FileMode.Open, FileAccess.Read);
-				XmlReader schemaReader = XmlReader.Create(schemaIn);
-				config c = (config)s.Deserialize(schemaReader);
-				schemaIn.Close();
+				config c;
+				// The file is closed even when its content can't be read as a config.
+				using (FileStream schemaIn = new FileStream(configFile, FileMode.Open, FileAccess.Read))
+				{
+					XmlReader schemaReader = XmlReader.Create(schemaIn);
+					c = (config)s.Deserialize(schemaReader);
+				}
 
 				// With Singleline, '.' also matches a newline.
 				_lineRegex = new Regex(c.regex, RegexOptions.Singleline | RegexOptions.Compiled);
