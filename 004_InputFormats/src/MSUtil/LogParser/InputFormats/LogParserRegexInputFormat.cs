@@ -284,7 +284,7 @@ namespace MSUtil.LogParser.InputFormats
 		private MultiFileReader _reader;
 		private string _currLine;
 
-		private int _numInvalidRecordsAllowed = 0;
+		private int _numInvalidRecordsSeen = 0;
 		/// <summary>
 		/// -1 allows any number of lines that do not match the regex.
 		/// </summary>
@@ -308,8 +308,7 @@ namespace MSUtil.LogParser.InputFormats
 				// This guards the rest of the reader, which indexes _fields without checking it.
 				if (_fields == null)
 				{
-					Exception e = new Exception("No config file specified. (-iCOMParams:ConfigFile=<pathtoxmlfile>)");
-					throw e;
+					throw new Exception("No config file specified. (-iCOMParams:ConfigFile=<pathtoxmlfile>)");
 				}
 
 				_reader = new MultiFileReader(from);
@@ -478,9 +477,9 @@ namespace MSUtil.LogParser.InputFormats
 					// The count runs across all files and is never reset. With N allowed, the
 					// (N+1)th non-matching line throws. -1 means unlimited, and 0 throws on the
 					// first one.
-					if (++_numInvalidRecordsAllowed > _numInvalidRecordsToAllow)
+					if (++_numInvalidRecordsSeen > _numInvalidRecordsToAllow)
 					{
-						throw new System.IO.InvalidDataException(String.Format("At least {0} lines did not match regex.\nRegex: {1}\nFile: {2}\tLine #:{3}\nLine: '{4}'", _numInvalidRecordsAllowed, _lineRegex, _reader.CurrentFilename, _reader.CurrentLineNum, _reader.CurrentLine) );
+						throw new System.IO.InvalidDataException(String.Format("At least {0} lines did not match regex.\nRegex: {1}\nFile: {2}\tLine #:{3}\nLine: '{4}'", _numInvalidRecordsSeen, _lineRegex, _reader.CurrentFilename, _reader.CurrentLineNum, _reader.CurrentLine) );
 					}
 				}
 			}
