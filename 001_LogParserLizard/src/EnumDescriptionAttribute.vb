@@ -16,9 +16,9 @@ Public Class EnumDescriptionAttribute
     ''' <summary>
     ''' Initializes a new instance of this class.
     ''' </summary>
-    ''' <param name="strPrinterName">Description value.</param>
-    Public Sub New(ByVal strPrinterName As String)
-        m_strDescription = strPrinterName
+    ''' <param name="strDescription">Description value.</param>
+    Public Sub New(ByVal strDescription As String)
+        m_strDescription = strDescription
     End Sub 'New
 
 #End Region 'Constructor And Destructor

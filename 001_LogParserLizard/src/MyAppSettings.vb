@@ -46,8 +46,8 @@ Public NotInheritable Class MyAppSettings
     End Function
     Private Shared Function GetAppConfig(ByVal key As String, ByVal encripted As Boolean) As String
         Dim value As String
-        Dim m_d As Symmetric
-        Dim m_e As Data
+        Dim crypto As Symmetric
+        Dim cryptoData As Data
 
         If m_ConfigurationMenager Is Nothing Then
             m_ConfigurationMenager = New ConfigurationMenager(Assembly.GetCallingAssembly.Location + ".config")
@@ -59,14 +59,14 @@ Public NotInheritable Class MyAppSettings
 
         If encripted Then
             value = m_ConfigurationMenager.AppSettings.Get(key)
-            m_e = New Data
+            cryptoData = New Data
             ' The stored value is hex text, which is turned back into bytes before decrypting.
-            m_e.Hex = value
-            m_d = New Symmetric(Symmetric.Provider.Rijndael, True)
+            cryptoData.Hex = value
+            crypto = New Symmetric(Symmetric.Provider.Rijndael, True)
             ' SetAppConfig uses the same key text. Changing it in one place only makes stored
             ' values unreadable.
-            m_d.Key.Text = "<ENCRYPTION_KEY>"
-            Return (m_d.Decrypt(m_e)).Text
+            crypto.Key.Text = "<ENCRYPTION_KEY>"
+            Return (crypto.Decrypt(cryptoData)).Text
         Else
             Return m_ConfigurationMenager.AppSettings.Get(key)
         End If
@@ -91,8 +91,8 @@ Public NotInheritable Class MyAppSettings
     End Sub
 
     Private Shared Sub SetAppConfig(ByVal key As String, ByVal value As String, ByVal encript As Boolean)
-        Dim m_d As Symmetric
-        Dim m_e As Data
+        Dim crypto As Symmetric
+        Dim cryptoData As Data
 
         If m_ConfigurationMenager Is Nothing Then
             m_ConfigurationMenager = New ConfigurationMenager(Assembly.GetCallingAssembly.Location + ".config")
@@ -103,12 +103,12 @@ Public NotInheritable Class MyAppSettings
         End If
 
         If encript Then
-            m_e = New Data
-            m_d = New Symmetric(Symmetric.Provider.Rijndael, True)
-            m_d.Key.Text = "<ENCRYPTION_KEY>"
-            m_e.Text = value
+            cryptoData = New Data
+            crypto = New Symmetric(Symmetric.Provider.Rijndael, True)
+            crypto.Key.Text = "<ENCRYPTION_KEY>"
+            cryptoData.Text = value
             ' Ciphertext is stored as hex so the config file stays plain text.
-            m_ConfigurationMenager.AppSettings.Set(key, (m_d.Encrypt(m_e)).Hex())
+            m_ConfigurationMenager.AppSettings.Set(key, (crypto.Encrypt(cryptoData)).Hex())
         Else
             m_ConfigurationMenager.AppSettings.Set(key, value)
         End If

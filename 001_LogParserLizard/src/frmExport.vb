@@ -119,7 +119,7 @@ Partial Public Class frmExport
         End Try
     End Sub
 
-    Private Sub btnOutputProperties_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles UltraButton1.Click
+    Private Sub btnInputProperties_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles UltraButton1.Click
         Try
             Dim dlg As New frmQueryProperties
             dlg.QueryPropertyType = frmQueryProperties.QueryPropertyTypes.InputFormat

@@ -183,11 +183,11 @@ Public NotInheritable Class HelperFunctions
         sfd.Filter = "Excel files (*.xls)|*.xls"
         If sfd.ShowDialog = Windows.Forms.DialogResult.OK Then
             MyAppContext.StatusBarText = "Saving Excel file..."
-            Dim m_excelExporter As New UltraGridExcelExporter()
+            Dim excelExporter As New UltraGridExcelExporter()
             ' Output beyond the .xls format limits raises an exception instead of being cut off
             ' silently.
-            m_excelExporter.FileLimitBehaviour = FileLimitBehaviour.ThrowException
-            m_excelExporter.Export(grid, sfd.FileName)
+            excelExporter.FileLimitBehaviour = FileLimitBehaviour.ThrowException
+            excelExporter.Export(grid, sfd.FileName)
 
         End If
 
