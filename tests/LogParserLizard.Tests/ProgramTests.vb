@@ -1,5 +1,5 @@
 ''' <summary>
-''' The jobs of the main window that run without a person: the query library, the options, the
+''' What the main window does without a person: the query library, the options, the
 ''' format properties and the error log.
 ''' </summary>
 Public Class ProgramTests

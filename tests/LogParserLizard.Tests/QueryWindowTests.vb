@@ -1,5 +1,5 @@
 ''' <summary>
-''' The query window's jobs, through LogParser and the Log Parser stand-in.
+''' What the query window does, through LogParser and the Log Parser stand-in.
 ''' </summary>
 Public Class QueryWindowTests
 

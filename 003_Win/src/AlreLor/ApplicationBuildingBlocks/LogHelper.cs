@@ -9,7 +9,7 @@ namespace AlreLor.ApplicationBuildingBlocks
 {
     /// <summary>
     /// The application log. It is appended to "Logs/AlreLor Log Parser_Log.log" under the
-    /// program's folder, the file that the send-log job attaches.
+    /// program's folder, the file that the main window mails when logs are sent.
     /// </summary>
     public static class LogHelper
     {
@@ -22,7 +22,7 @@ namespace AlreLor.ApplicationBuildingBlocks
             FileAppender appender = new FileAppender();
             appender.File = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Logs", "AlreLor Log Parser_Log.log");
             appender.AppendToFile = true;
-            // The file is opened only while a line is written, so the send-log job can copy it
+            // The file is opened only while a line is written, so it can be copied for mailing
             // while the program runs.
             appender.LockingModel = new FileAppender.MinimalLock();
             appender.Layout = layout;
