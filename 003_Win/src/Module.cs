@@ -6,15 +6,14 @@ using System.Security;
 internal partial class Module
 {
     // Methods
-    public static unsafe void* gn(uint nBytes)
+    public static unsafe void* AllocateBytes(uint nBytes)
     {
-        // malloc returns null on failure, and ij checks for that. gn itself reports nothing.
-        void* p;
-        p = malloc(nBytes);
-        return p;
+        // malloc returns null on failure, and AllocateTempBufferHeap checks for that. AllocateBytes
+        // itself reports nothing.
+        return malloc(nBytes);
     }
 
-    public static unsafe void go(void* p)
+    public static unsafe void FreeBytes(void* p)
     {
         // As with the CRT free, a null pointer is accepted.
         free(p);
@@ -22,23 +21,21 @@ internal partial class Module
 
     public static unsafe void* InterlockedExchangePointer(void** pp, void* pNew)
     {
-        void* p;
         // The pointer is exchanged as a 32-bit int. This is correct only where pointers are 4
         // bytes, which is the same assumption behind the +4 offsets in this class.
-        p = (void*)InterlockedExchange((int*)pp, (int)pNew);
-        return p;
+        return (void*)InterlockedExchange((int*)pp, (int)pNew);
     }
 
     public static uint gr()
     {
-        return (uint)3;
+        return 3u;
     }
 
-    public static unsafe void gu(ATL.CTrace* p, sbyte* pszFileName, int nLine, uint dwCategory, uint nLevel, sbyte* pszFmt, sbyte* args)
+    public static unsafe void TraceV(ATL.CTrace* p, sbyte* pszFileName, int nLine, uint dwCategory, uint nLevel, sbyte* pszFmt, sbyte* args)
     {
         // The 32-bit value stored 4 bytes into the CTrace object is passed as the first argument
         // of AtlTraceVA. The remaining arguments are forwarded unchanged.
-        AtlTraceVA((uint)*(int*)(checked((nint)unchecked((ulong)p + (ulong)4))), (sbyte*)pszFileName, nLine, dwCategory, nLevel, pszFmt, args);
+        AtlTraceVA((uint)*(int*)(checked((nint)unchecked((ulong)p + 4))), pszFileName, nLine, dwCategory, nLevel, pszFmt, args);
     }
 
     /// <summary>
@@ -46,61 +43,62 @@ internal partial class Module
     /// the call can be used as an initializer.
     /// </summary>
     [SpecialName]
-    public static unsafe ATL.CTraceFileAndLineInfo* gv(ATL.CTraceFileAndLineInfo* p, sbyte* pszFileName, int nLineNo)
+    public static unsafe ATL.CTraceFileAndLineInfo* InitTraceFileAndLineInfo(ATL.CTraceFileAndLineInfo* p, sbyte* pszFileName, int nLineNo)
     {
         *(int*)p = (int)pszFileName;
-        *(int*)(checked((nint)unchecked((ulong)p + (ulong)4))) = nLineNo;
+        *(int*)(checked((nint)unchecked((ulong)p + 4))) = nLineNo;
         return p;
     }
 
-    public static unsafe uint gw(ATL.CTraceCategory* p)
+    public static unsafe uint GetTraceCategoryValue(ATL.CTraceCategory* p)
     {
         // Returns the first 32-bit field of the category.
         return (uint)(*(int*)p);
     }
 
-    public static void gy()
+    public static void ThrowLastWin32Error()
     {
         uint num;
         num = GetLastError();
         // A positive Win32 error is turned into an HRESULT: the low 16 bits are kept, facility 7
         // is set in bits 16 to 22, and the severity bit is set. For example, error 5 becomes
-        // 0x80070005. A zero or an already negative value is passed to gx unchanged.
-        gx(((int)num > 0) ? unchecked((int)((num & 65535u) | 458752u | 2147483648u))
-                          : unchecked((int)num));
+        // 0x80070005. A zero or an already negative value is passed to ThrowHResult unchanged.
+        ThrowHResult(((int)num > 0) ? unchecked((int)((num & 65535u) | 458752u | 2147483648u))
+                                    : unchecked((int)num));
     }
 
     /// <summary>
-    /// The character buffer starts 16 bytes past the CStringData header. il subtracts the same 16,
-    /// so the two offsets must change together.
+    /// The character buffer starts 16 bytes past the CStringData header. GetStringData subtracts
+    /// the same 16, so the two offsets must change together.
     /// </summary>
-    public static unsafe void* gz(ATL.CStringData* p)
+    public static unsafe void* GetStringDataChars(ATL.CStringData* p)
     {
-        return (void*)(checked((nint)unchecked((ulong)p + (ulong)16)));
+        return (void*)(checked((nint)unchecked((ulong)p + 16)));
     }
 
     [return: MarshalAs(UnmanagedType.U1)]
-    public static unsafe bool hb(ATL.CStringData* p)
+    public static unsafe bool IsStringDataLocked(ATL.CStringData* p)
     {
         // In ATL's CStringData, the field at offset 12 is the reference count. A negative count
         // marks the buffer as locked.
-        return *(int*)(checked((nint)unchecked((ulong)p + (ulong)12))) < 0;
+        return *(int*)(checked((nint)unchecked((ulong)p + 12))) < 0;
     }
 
     /// <summary>
-    /// Chooses between two function pointers based on the platform. Bit 0 of bc marks that bb
-    /// already holds the answer, so later calls reuse it instead of asking GetVersion again.
+    /// Chooses between two function pointers based on the platform. Bit 0 of IsWin9xGuard marks
+    /// that IsWin9x already holds the answer, so later calls reuse it instead of asking GetVersion
+    /// again.
     /// </summary>
-    public static unsafe void hd(void** ppThunk, void* pfnWin9x, void* pfnNT)
+    public static unsafe void SetPlatformThunk(void** ppThunk, void* pfnWin9x, void* pfnNT)
     {
-        if ((bc & 1u) == 0) {
-            bc |= 1u;
-            // GetVersion sets the high bit on the Win9x family and clears it on NT, so bb is true
-            // for Win9x.
-            bb = ((GetVersion() & 2147483648u) != 0);
+        if ((IsWin9xGuard & 1u) == 0) {
+            IsWin9xGuard |= 1u;
+            // GetVersion sets the high bit on the Win9x family and clears it on NT, so IsWin9x is
+            // true for Win9x.
+            IsWin9x = ((GetVersion() & 2147483648u) != 0);
         }
         void* p;
-        if (bb)
+        if (IsWin9x)
             p = pfnWin9x;
         else
             p = pfnNT;
@@ -113,7 +111,7 @@ internal partial class Module
     /// Clears the first 32-bit field and returns p for use as an initializer.
     /// </summary>
     [SpecialName]
-    public static unsafe ATL._ATL_SAFE_ALLOCA_IMPL.h* hq(ATL._ATL_SAFE_ALLOCA_IMPL.h* p)
+    public static unsafe ATL._ATL_SAFE_ALLOCA_IMPL.CAtlSafeAllocBufferManager* InitSafeAllocBufferManager(ATL._ATL_SAFE_ALLOCA_IMPL.CAtlSafeAllocBufferManager* p)
     {
         *(int*)p = 0;
         return p;
@@ -123,71 +121,69 @@ internal partial class Module
     /// Clears the buffer pointer at offset 0, so an object that never allocated holds null.
     /// </summary>
     [SpecialName]
-    public static unsafe ATL.o* hu(ATL.o* p)
+    public static unsafe ATL.CTempBuffer* InitTempBuffer(ATL.CTempBuffer* p)
     {
         *(int*)p = 0;
         return p;
     }
 
-    public static unsafe void hv(ATL.o* p)
+    public static unsafe void DestroyTempBuffer(ATL.CTempBuffer* p)
     {
         // The block is freed only when the pointer at offset 0 does not point at the storage right
         // after it, at p+4.
-        if (*(int*)p != (nint)unchecked((ulong)p + (ulong)4))
-            id(p);
+        if (*(int*)p != (nint)unchecked((ulong)p + 4))
+            FreeTempBufferHeap(p);
     }
 
-    public static unsafe sbyte* hw(ATL.o* p)
+    public static unsafe sbyte* GetTempBufferPointer(ATL.CTempBuffer* p)
     {
         return (sbyte*)*(int*)p;
     }
 
-    public static unsafe sbyte* hx(ATL.o* p, uint nElements)
+    public static unsafe sbyte* AllocateTempBuffer(ATL.CTempBuffer* p, uint nElements)
     {
-        sbyte* p2;
-        p2 = ic(p, nElements);
-        return p2;
+        return AllocateTempBufferBytes(p, nElements);
     }
 
     /// <summary>
-    /// The pointer at offset 0 is first aimed at the inline storage at p+4. ie then replaces it
-    /// with a malloc block only when the result needs more than 128 bytes. hz relies on this
-    /// address to decide whether to free.
+    /// The pointer at offset 0 is first aimed at the inline storage at p+4. ConvertWideToMultiByte
+    /// then replaces it with a malloc block only when the result needs more than 128 bytes.
+    /// DestroyWideToMultiByte relies on this address to decide whether to free.
     /// </summary>
     [SpecialName]
-    public static unsafe ATL.n* hy(ATL.n* p, ushort* psz)
+    public static unsafe ATL.CW2AEX* InitWideToMultiByte(ATL.CW2AEX* p, ushort* psz)
     {
-        *(int*)p = (int)(checked((nint)unchecked((ulong)p + (ulong)4)));
-        ie(p, psz, gt());
+        *(int*)p = (int)(checked((nint)unchecked((ulong)p + 4)));
+        ConvertWideToMultiByte(p, psz, GetConversionCodePage());
         return p;
     }
 
-    public static unsafe void hz(ATL.n* p)
+    public static unsafe void DestroyWideToMultiByte(ATL.CW2AEX* p)
     {
         // A pointer equal to p+4 is the inline buffer and must not be freed. Only a heap block
-        // from ie is released.
-        if (*(int*)p != (nint)unchecked((ulong)p + (ulong)4))
+        // from ConvertWideToMultiByte is released.
+        if (*(int*)p != (nint)unchecked((ulong)p + 4))
             free((void*)*(int*)p);
     }
 
-    public static unsafe sbyte* ia(ATL.n* p)
+    public static unsafe sbyte* GetWideToMultiByteText(ATL.CW2AEX* p)
     {
         return (sbyte*)*(int*)p;
     }
 
     [SpecialName]
-    public static unsafe ATL.q* ib(ATL.q* p, ATL.q* strSrc)
+    public static unsafe ATL.CStringT* InitStringCopy(ATL.CStringT* p, ATL.CStringT* strSrc)
     {
-        ig((ATL.r*)p, (ATL.r*)strSrc);
+        InitSimpleStringCopy((ATL.CSimpleStringT*)p, (ATL.CSimpleStringT*)strSrc);
         return p;
     }
 
-    public static unsafe void id(ATL.o* p)
+    public static unsafe void FreeTempBufferHeap(ATL.CTempBuffer* p)
     {
-        go((void*)*(int*)p);
+        FreeBytes((void*)*(int*)p);
     }
 
-    public static unsafe void ie(ATL.n* p, ushort* psz, uint nCodePage)
+    public static unsafe void ConvertWideToMultiByte(ATL.CW2AEX* p, ushort* psz, uint nCodePage)
     {
         // A null source leaves a null buffer pointer and skips the conversion.
         if (psz == null)
@@ -206,74 +202,72 @@ internal partial class Module
             if (num > 128) {
                 *(int*)p = (int)malloc((uint)num);
                 if (*(int*)p == 0)
-                    gx(unchecked((int)2147942414u));
+                    ThrowHResult(unchecked((int)2147942414u));
             }
             // WideCharToMultiByte returns 0 on failure, so the error is taken from GetLastError
-            // through gy. No default character or used-default flag is requested.
-            if (WideCharToMultiByte(nCodePage, 0u, (ushort*)psz, num2, (sbyte*)*(int*)p, num, (sbyte*)0L, (int*)0L) == 0)
-                gy();
+            // through ThrowLastWin32Error. No default character or used-default flag is requested.
+            if (WideCharToMultiByte(nCodePage, 0u, psz, num2, (sbyte*)*(int*)p, num, null, null) == 0)
+                ThrowLastWin32Error();
         }
     }
 
     /// <summary>
-    /// Copy assignment: reads the source's header, passes it through im, and attaches the returned
-    /// header to p through ik.
+    /// Copy assignment: reads the source's header, passes it through CloneStringData, and attaches
+    /// the returned header to p through AttachStringData.
     /// </summary>
     [SpecialName]
-    public static unsafe ATL.r* ig(ATL.r* p, ATL.r* strSrc)
+    public static unsafe ATL.CSimpleStringT* InitSimpleStringCopy(ATL.CSimpleStringT* p, ATL.CSimpleStringT* strSrc)
     {
         ATL.CStringData* pData2;
-        ATL.CStringData* pData = il(strSrc);
-        pData2 = im(pData);
-        ik(p, pData2);
+        ATL.CStringData* pData = GetStringData(strSrc);
+        pData2 = CloneStringData(pData);
+        AttachStringData(p, pData2);
         return p;
     }
 
     /// <summary>
-    /// Hands the header, not the character pointer, to hc.
+    /// Hands the header, not the character pointer, to ReleaseStringData.
     /// </summary>
-    public static unsafe void ih(ATL.r* p)
+    public static unsafe void DestroySimpleString(ATL.CSimpleStringT* p)
     {
-        ATL.CStringData* p2;
-        p2 = il(p);
-        hc(p2);
+        ReleaseStringData(GetStringData(p));
     }
 
     /// <summary>
     /// The caller's data begins 8 bytes past the node header.
     /// </summary>
-    public static unsafe void* ii(ATL._ATL_SAFE_ALLOCA_IMPL.h.CAtlSafeAllocBufferNode* p)
+    public static unsafe void* GetSafeAllocNodeData(ATL._ATL_SAFE_ALLOCA_IMPL.CAtlSafeAllocBufferManager.CAtlSafeAllocBufferNode* p)
     {
-        return (void*)(checked((nint)unchecked((ulong)p + (ulong)8)));
+        return (void*)(checked((nint)unchecked((ulong)p + 8)));
     }
 
     /// <summary>
-    /// The pointer is stored only after the null check, so a failed allocation reaches gx before
-    /// anything is written to p.
+    /// The pointer is stored only after the null check, so a failed allocation reaches ThrowHResult
+    /// before anything is written to p.
     /// </summary>
-    public static unsafe void ij(ATL.o* p, uint nBytes)
+    public static unsafe void AllocateTempBufferHeap(ATL.CTempBuffer* p, uint nBytes)
     {
         sbyte* p2;
-        // A null result from gn means malloc failed.
-        p2 = (sbyte*)gn(nBytes);
+        // A null result from AllocateBytes means malloc failed.
+        p2 = (sbyte*)AllocateBytes(nBytes);
         if (p2 == null)
-            gx(unchecked((int)2147942414u));
+            ThrowHResult(unchecked((int)2147942414u));
         *(int*)p = (int)p2;
     }
 
     /// <summary>
     /// The object stores the character pointer, not the header. The header is found again only
-    /// through il.
+    /// through GetStringData.
     /// </summary>
-    public static unsafe void ik(ATL.r* p, ATL.CStringData* pData)
+    public static unsafe void AttachStringData(ATL.CSimpleStringT* p, ATL.CStringData* pData)
     {
-        *(int*)p = (int)gz(pData);
+        *(int*)p = (int)GetStringDataChars(pData);
     }
 
-    public static unsafe ATL.CStringData* il(ATL.r* p)
+    public static unsafe ATL.CStringData* GetStringData(ATL.CSimpleStringT* p)
     {
-        // This is the inverse of gz. The stored pointer addresses the characters, and the header
-        // sits 16 bytes before them.
+        // This is the inverse of GetStringDataChars. The stored pointer addresses the characters,
+        // and the header sits 16 bytes before them.
         return (ATL.CStringData*)(*(int*)p - 16);
     }
 
@@ -281,7 +275,7 @@ internal partial class Module
     /// nChars is used directly as a byte count, so it must be non-negative. A negative value
     /// converts to a very large unsigned size.
     /// </summary>
-    public static unsafe void io(sbyte* pchDest, sbyte* pchSrc, int nChars)
+    public static unsafe void CopyChars(sbyte* pchDest, sbyte* pchSrc, int nChars)
     {
         memcpy(pchDest, pchSrc, (uint)nChars);
     }
@@ -289,9 +283,9 @@ internal partial class Module
     /// <summary>
     /// Always reports the same out-of-memory code as the allocation checks.
     /// </summary>
-    public static void ip()
+    public static void ThrowOutOfMemory()
     {
-        gx(unchecked((int)2147942414u));
+        ThrowHResult(unchecked((int)2147942414u));
     }
 
     /// <summary>
@@ -300,9 +294,7 @@ internal partial class Module
     /// </summary>
     public static unsafe sbyte* _tcsncpy(sbyte* _s1, sbyte* _s2, uint _n)
     {
-        byte* p;
-        p = _mbsnbcpy((byte*)_s1, (byte*)_s2, _n);
-        return (sbyte*)p;
+        return (sbyte*)_mbsnbcpy((byte*)_s1, (byte*)_s2, _n);
     }
 
     /// <summary>
@@ -311,15 +303,13 @@ internal partial class Module
     /// </summary>
     public static unsafe sbyte* _tcsrchr(sbyte* _s1, uint _c)
     {
-        byte* p;
-        p = _mbsrchr((byte*)_s1, _c);
-        return (sbyte*)p;
+        return (sbyte*)_mbsrchr((byte*)_s1, _c);
     }
 
     /// <summary>
     /// p is not used. Only the framework's try-block cleanup runs.
     /// </summary>
-    public static unsafe void iq(AFX_EXCEPTION_LINK* p)
+    public static unsafe void DestroyExceptionLink(AFX_EXCEPTION_LINK* p)
     {
         AfxTryCleanup();
     }
@@ -329,9 +319,9 @@ internal partial class Module
     /// initializer.
     /// </summary>
     [SpecialName]
-    public static unsafe AlreLor.Win.XMessageBoxClasses.CDialogItem* jb(AlreLor.Win.XMessageBoxClasses.CDialogItem* p, int cType)
+    public static unsafe AlreLor.Win.XMessageBoxClasses.CDialogItem* InitDialogItem(AlreLor.Win.XMessageBoxClasses.CDialogItem* p, int cType)
     {
-        *(int*)(checked((nint)unchecked((ulong)p + (ulong)20))) = cType;
+        *(int*)(checked((nint)unchecked((ulong)p + 20))) = cType;
         return p;
     }
 
@@ -588,7 +578,7 @@ internal partial class Module
     [MethodImplAttribute(MethodImplOptions.Unmanaged | MethodImplOptions.PreserveSig),
     SpecialName,
     SuppressUnmanagedCodeSecurity]
-    public static extern unsafe CRect* jh(CRect* p0);
+    public static extern unsafe CRect* InitRect(CRect* p0);
 
     [MethodImplAttribute(MethodImplOptions.Unmanaged | MethodImplOptions.PreserveSig),
     SuppressUnmanagedCodeSecurity]
@@ -612,7 +602,7 @@ internal partial class Module
 
     [MethodImplAttribute(MethodImplOptions.Unmanaged | MethodImplOptions.PreserveSig),
     SuppressUnmanagedCodeSecurity]
-    public static extern unsafe int jj(CObject* p0, CRuntimeClass* p1);
+    public static extern unsafe int IsKindOf(CObject* p0, CRuntimeClass* p1);
 
     [MethodImplAttribute(MethodImplOptions.Unmanaged | MethodImplOptions.PreserveSig),
     SuppressUnmanagedCodeSecurity]
@@ -641,7 +631,7 @@ internal partial class Module
     [MethodImplAttribute(MethodImplOptions.Unmanaged | MethodImplOptions.PreserveSig),
     SpecialName,
     SuppressUnmanagedCodeSecurity]
-    public static extern unsafe AFX_EXCEPTION_LINK* jl(AFX_EXCEPTION_LINK* p0);
+    public static extern unsafe AFX_EXCEPTION_LINK* InitExceptionLink(AFX_EXCEPTION_LINK* p0);
 
     [MethodImplAttribute(MethodImplOptions.Unmanaged | MethodImplOptions.PreserveSig),
     SuppressUnmanagedCodeSecurity]

@@ -7,29 +7,29 @@ internal partial class Module
 {
     // Fields
 
-    public static bool bb;
+    public static bool IsWin9x;
 
-    public static uint bc;
+    public static uint IsWin9xGuard;
 
     // External methods
 
     [MethodImplAttribute(MethodImplOptions.Unmanaged | MethodImplOptions.PreserveSig),
     SuppressUnmanagedCodeSecurity]
-    public static extern uint gt();
+    public static extern uint GetConversionCodePage();
 
     [MethodImplAttribute(MethodImplOptions.Unmanaged | MethodImplOptions.PreserveSig),
     SuppressUnmanagedCodeSecurity]
-    public static extern void gx(int p0);
+    public static extern void ThrowHResult(int p0);
 
     [MethodImplAttribute(MethodImplOptions.Unmanaged | MethodImplOptions.PreserveSig),
     SuppressUnmanagedCodeSecurity]
-    public static extern unsafe void hc(ATL.CStringData* p0);
+    public static extern unsafe void ReleaseStringData(ATL.CStringData* p0);
 
     [MethodImplAttribute(MethodImplOptions.Unmanaged | MethodImplOptions.PreserveSig),
     SuppressUnmanagedCodeSecurity]
-    public static extern unsafe sbyte* ic(ATL.o* p0, uint p1);
+    public static extern unsafe sbyte* AllocateTempBufferBytes(ATL.CTempBuffer* p0, uint p1);
 
     [MethodImplAttribute(MethodImplOptions.Unmanaged | MethodImplOptions.PreserveSig),
     SuppressUnmanagedCodeSecurity]
-    public static extern unsafe ATL.CStringData* im(ATL.CStringData* p0);
+    public static extern unsafe ATL.CStringData* CloneStringData(ATL.CStringData* p0);
 }

@@ -80,25 +80,25 @@ namespace ATL
     {
     }
 
-    public struct n
+    public struct CW2AEX
     {
     }
 
-    public struct o
+    public struct CTempBuffer
     {
     }
 
-    public struct q
+    public struct CStringT
     {
     }
 
-    public struct r
+    public struct CSimpleStringT
     {
     }
 
     namespace _ATL_SAFE_ALLOCA_IMPL
     {
-        public struct h
+        public struct CAtlSafeAllocBufferManager
         {
             public struct CAtlSafeAllocBufferNode
             {
