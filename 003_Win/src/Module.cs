@@ -212,7 +212,7 @@ internal partial class Module
     }
 
     /// <summary>
-    /// Copy assignment: reads the source's header, passes it through CloneStringData, and attaches
+    /// Copy construction: reads the source's header, passes it through CloneStringData, and attaches
     /// the returned header to p through AttachStringData.
     /// </summary>
     [SpecialName]
